@@ -73,6 +73,22 @@ Public Class ModuleController
     End Sub
 
     ''' <summary>
+    ''' Shows the Choose City popup over the cities in PopupInput. OK leaves the chosen cCity in
+    ''' PopupOutput; Cancel leaves a cCity without a name, so the current city is kept.
+    ''' </summary>
+    <EventSubscription("PopupChooseCity", Thread:=ThreadOption.UserInterface)> _
+    Public Sub OnChooseCity(ByVal sender As Object, ByVal e As System.EventArgs)
+        Using popup As New CityPopUp()
+            popup.CCityBindingSource.DataSource = Me.WorkItem.RootWorkItem.State("PopupInput")
+            If popup.ShowDialog() = DialogResult.OK Then
+                Me.WorkItem.RootWorkItem.State("PopupOutput") = popup.CCityBindingSource.Current
+            Else
+                Me.WorkItem.RootWorkItem.State("PopupOutput") = New ZipCodeLookUpController.Interface.BusinessEntities.cCity()
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Get with True raises if the login or translator service is not registered, so both must be
     ''' added before this module runs.
     ''' </summary>
