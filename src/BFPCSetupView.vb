@@ -87,6 +87,9 @@ Public Class BFPCSetupView
         NavigatorControl.ValueMember = "RecordedDt"
         bsBFPCList.DataSource = _presenter.Data
         bsBFPCList.DataMember = "cBFPeerCounselorList"
+        ' Mono drops the detail source's DataMember while the designer's type source is unbound,
+        ' so the history is bound again here to the counselor list that now has items.
+        bsCBFPeerCounselorDetailList.DataMember = "cBFPeerCounselorDetailList"
         _bDataBound = True
         ' Every bind starts read-only; editing begins through the navigator's Edit.
         MakeReadOnly(True)
@@ -346,8 +349,9 @@ Public Class BFPCSetupView
     ''set security if one is populated
     Private Sub bsBFPCList_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles bsBFPCList.PositionChanged
         ' Access is evaluated per current record, so it must be recomputed whenever the position
-        ' moves.
-        SetSecurity()
+        ' moves. While BindData rebinds there may be no current record yet (Mono raises the event
+        ' before it sets one), and OnShown or the next move sets the rights.
+        If _bDataBound Then SetSecurity()
     End Sub
     ''new 
     Private Sub bsCBFPeerCounselorDetailList_AddingNew(ByVal sender As Object, ByVal e As System.ComponentModel.AddingNewEventArgs) Handles bsCBFPeerCounselorDetailList.AddingNew

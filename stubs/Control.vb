@@ -136,6 +136,20 @@ Namespace TALMEBEX.Infrastructure.Control
         Private _rowEditing As Integer = -1
         Private _rowValid As Boolean = True
 
+        ''' <summary>The grid follows its binding source when that source's DataMember changes.</summary>
+        Protected Overrides Sub OnDataSourceChanged(ByVal e As System.EventArgs)
+            MyBase.OnDataSourceChanged(e)
+            Dim source As BindingSource = TryCast(DataSource, BindingSource)
+            If source Is Nothing Then Return
+            RemoveHandler source.DataMemberChanged, AddressOf OnDataMemberChanged
+            AddHandler source.DataMemberChanged, AddressOf OnDataMemberChanged
+        End Sub
+
+        Private Sub OnDataMemberChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+            DataSource = Nothing
+            DataSource = sender
+        End Sub
+
         ''' <summary>Applies the program's grid look.</summary>
         Public Sub SetGridStyle()
             BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle

@@ -145,8 +145,15 @@ Namespace TALMEBEX.Infrastructure.Layout
             Set(ByVal value As BindingSource)
                 _bindingSource = value
                 _records.DataSource = value
+                AddHandler value.ListChanged, AddressOf ShowPosition
+                AddHandler value.PositionChanged, AddressOf ShowPosition
             End Set
         End Property
+
+        ''' <summary>The record selector shows the record that the BindingSource is on.</summary>
+        Private Sub ShowPosition(ByVal sender As Object, ByVal e As System.EventArgs)
+            If _bindingSource.Position < _records.Items.Count Then _records.SelectedIndex = _bindingSource.Position
+        End Sub
 
         Public Property NavigatorLabelText() As String
             Get
