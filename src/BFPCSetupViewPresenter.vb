@@ -178,6 +178,18 @@ Public Class BFPCSetupViewPresenter
         Dim aErdBFPeerCounselor As Services.SystemAdministration.BusinessObjects.BFPCSetupDatasetEntity = _systemAdminCSService.GetBFPCSetup()
         _bfPCEntity = _translator.Translate(Of cBFPCSetupDatasetEntity)(aErdBFPeerCounselor)
 
+        RemoveCounselorsOfHiddenStaff()
+
+
+        ShowSystemMessage()
+        View.BindData(Guid.Empty)
+
+    End Sub
+
+    ''' <summary>
+    ''' Drops every counselor whose Stfp_ID is not in _staffForView, on load and after each save.
+    ''' </summary>
+    Private Sub RemoveCounselorsOfHiddenStaff()
         Dim i As Integer = 0
         ' The index only advances when a counselor is kept, because RemoveAt shifts the next item
         ' into slot i. A For Each loop could not remove items from the list it is walking.
@@ -196,11 +208,6 @@ Public Class BFPCSetupViewPresenter
                 _bfPCEntity.cBFPeerCounselorList.RemoveAt(i)
             End If
         End While
-
-
-        ShowSystemMessage()
-        View.BindData(Guid.Empty)
-
     End Sub
 
     ''' <summary>
@@ -394,6 +401,7 @@ Public Class BFPCSetupViewPresenter
 
             aErdPCEntity = _systemAdminCSService.SaveBFPCSetup(_translator.Translate(Of Services.SystemAdministration.BusinessObjects.BFPCSetupDatasetEntity)(_bfPCEntity))
             _bfPCEntity = _translator.Translate(Of cBFPCSetupDatasetEntity)(aErdPCEntity)
+            RemoveCounselorsOfHiddenStaff()
 
             RaiseEvent UpdateBFPC(Me, New EventArgs)
 

@@ -119,12 +119,15 @@ Namespace TALMEBEX.Infrastructure.Control
             End Set
         End Property
 
-        ''' <summary>Shows the list for the current state and the bound value in it.</summary>
+        ''' <summary>Shows the list for the current state and the bound record's value in it.</summary>
         Private Sub ShowList()
             Dim list As Object = If(_readOnly OrElse _myActiveList Is Nothing, _myList, _myActiveList)
             If list Is Nothing OrElse list Is DataSource Then Return
             DataSource = list
-            If DataBindings("SelectedValue") IsNot Nothing Then DataBindings("SelectedValue").ReadValue()
+            SelectedIndex = -1
+            Dim binding As Binding = DataBindings("SelectedValue")
+            If binding Is Nothing OrElse Not binding.IsBinding Then Return
+            If binding.BindingManagerBase.Position >= 0 AndAlso binding.BindingManagerBase.Position < binding.BindingManagerBase.Count Then binding.ReadValue()
         End Sub
     End Class
 
@@ -250,17 +253,35 @@ Namespace TALMEBEX.Infrastructure.Control
         End Function
     End Class
 
-    ''' <summary>A binding that shows an empty value (Nothing) as empty.</summary>
+    ''' <summary>A binding that shows an empty value (Nothing) as empty, and writes it back so.</summary>
     Public Class WicBinding
         Inherits Binding
 
         Public Sub New(ByVal propertyName As String, ByVal dataSource As Object, ByVal dataMember As String, ByVal formattingEnabled As Boolean)
             MyBase.New(propertyName, dataSource, dataMember, formattingEnabled)
+            Me.FormattingEnabled = formattingEnabled
+            DataSourceNullValue = Nothing
         End Sub
 
         Protected Overrides Sub OnFormat(ByVal cevent As ConvertEventArgs)
             MyBase.OnFormat(cevent)
             If cevent.Value Is Nothing OrElse IsDBNull(cevent.Value) Then cevent.Value = String.Empty
+        End Sub
+
+        ''' <summary>
+        ''' After it writes a value, its binding source tells its lists that the current item
+        ''' changed, so that the lists related to it (a record's details) hear of it too.
+        ''' </summary>
+        Protected Overrides Sub OnBindingComplete(ByVal e As BindingCompleteEventArgs)
+            MyBase.OnBindingComplete(e)
+            If e.BindingCompleteContext = BindingCompleteContext.DataSourceUpdate AndAlso e.BindingCompleteState = BindingCompleteState.Success AndAlso TypeOf DataSource Is BindingSource Then
+                CType(DataSource, BindingSource).ResetBindings(False)
+            End If
+        End Sub
+
+        Protected Overrides Sub OnParse(ByVal cevent As ConvertEventArgs)
+            MyBase.OnParse(cevent)
+            If (cevent.Value Is Nothing OrElse IsDBNull(cevent.Value)) AndAlso cevent.DesiredType.IsValueType Then cevent.Value = Activator.CreateInstance(cevent.DesiredType)
         End Sub
     End Class
 

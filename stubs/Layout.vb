@@ -67,8 +67,9 @@ Namespace TALMEBEX.Infrastructure.Layout
 
         ''' <summary>Adds a record through the BindingSource and opens it for editing.</summary>
         Private Sub AddItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
-            baseNavigatorUserControl.BindingSource.AllowNew = True
-            baseNavigatorUserControl.BindingSource.AddNew()
+            Dim source As BindingSource = baseNavigatorUserControl.BindingSource
+            source.AllowNew = True
+            source.Position = source.IndexOf(source.AddNew())
             OnEditItemClick()
         End Sub
 
