@@ -144,11 +144,11 @@ Namespace TALMEBEX.Infrastructure.Control
             MyBase.OnDataSourceChanged(e)
             Dim source As BindingSource = TryCast(DataSource, BindingSource)
             If source Is Nothing Then Return
-            RemoveHandler source.DataMemberChanged, AddressOf OnDataMemberChanged
-            AddHandler source.DataMemberChanged, AddressOf OnDataMemberChanged
+            RemoveHandler source.DataMemberChanged, AddressOf FollowDataMember
+            AddHandler source.DataMemberChanged, AddressOf FollowDataMember
         End Sub
 
-        Private Sub OnDataMemberChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub FollowDataMember(ByVal sender As Object, ByVal e As System.EventArgs)
             DataSource = Nothing
             DataSource = sender
         End Sub
