@@ -15,17 +15,7 @@ Namespace EntityTranslators
     ''' perform the translations.  
     ''' </remarks>
     Public Class ParticipantCountTranslator
-        Inherits EntityMapperTranslator(Of TALMEBEX.BFPCSetup.Interface.BusinessEntities.cParticipantCount, Services.SystemAdministration.BusinessObjects.ParticipantCount)
-
-        ''' <summary>
-        ''' An unset (default) Guid makes GetStfpID ask a new LoginService on every call.
-        ''' </summary>
-        Private _stfpId As Guid
-        ''' <summary>
-        ''' This is Nothing until supplied or first needed by GetUserName, which then loads and
-        ''' keeps it.
-        ''' </summary>
-        Private _users As Dictionary(Of System.Guid, System.String)
+        Inherits StaffEntityTranslator(Of TALMEBEX.BFPCSetup.Interface.BusinessEntities.cParticipantCount, Services.SystemAdministration.BusinessObjects.ParticipantCount)
 
         ''' <summary>
         ''' Empty constructor
@@ -40,64 +30,8 @@ Namespace EntityTranslators
         ''' </summary>
         ''' <param name="stfpId">Staff PID that is to be applied to any new/changed entities.</param>
         Public Sub New(ByVal stfpId As System.Guid, ByVal users As Dictionary(Of System.Guid, System.String))
-            _stfpId = stfpId
-            _users = users
+            MyBase.New(stfpId, users)
         End Sub
-
-        ''' <summary>
-        ''' The StaffPID that is to be applied to any new/changed entities.
-        ''' </summary>
-        Public Overridable Property StfpID() As Guid
-            Get
-                Return _stfpId
-            End Get
-            Set(ByVal value As Guid)
-                _stfpId = value
-            End Set
-        End Property
-
-        ''' <summary>
-        ''' Gets the StaffPID.  This will either use the defined
-        ''' supplied StaffPID (assigned during initialization or property 
-        ''' setting) or it will attempt to retrieve it from the 
-        ''' LoginService (a backup at least for the single user side).
-        ''' </summary>
-        Private Function GetStfpID() As System.Guid
-            Dim currentStfpId As New System.Guid
-
-            ' Either test matches the default Guid, so this branch runs whenever no staff id was
-            ' set.
-            If _stfpId.Equals(New System.Guid) OrElse _stfpId.Equals(System.Guid.Empty) Then
-                Dim loginService As LoginController.Interface.Services.ILoginService = New TALMEBEX.LoginController.Services.LoginService()
-                currentStfpId = loginService.GetStfpID()
-            Else
-                currentStfpId = _stfpId
-            End If
-
-            Return currentStfpId
-        End Function
-
-        Private Function GetUserName(ByVal id As System.Guid) As String
-            'Defines the empty string username.
-            Dim userName As System.String = System.String.Empty
-
-            'Tests that the user list has been initialized.
-            If _users Is Nothing Then
-                'Calls the LoginService to get the user list.
-                Dim loginService As LoginController.Interface.Services.ILoginService = New LoginController.Services.LoginService()
-                ' A Nothing result leaves the list unset, so the next lookup tries again.
-                _users = loginService.GetUserNames()
-            End If
-
-            'Tests that the user list exists and contains the id.
-            If _users IsNot Nothing AndAlso _users.ContainsKey(id) Then
-                'Returns the user name associated with the id.
-                userName = _users.Item(id)
-            End If
-
-            ' Returns an empty string when the id is unknown or no list could be loaded.
-            Return userName
-        End Function
 
         ''' <summary>
         ''' BusinessToService - Translation of an entity in the Business Entities space to a Service Object type.
