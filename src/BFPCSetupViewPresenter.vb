@@ -171,8 +171,8 @@ Public Class BFPCSetupViewPresenter
         _phoneType = _codeService.GetCodeList(105, True).cCodeList
         _altPhoneType = _codeService.GetCodeList(105, True).cCodeList
 
-        ' Staff lists must be loaded before the loop below, which drops every counselor whose
-        ' Stfp_ID is not in _staffForView.
+        ' Staff lists must be loaded before RemoveCounselorsOfHiddenStaff below, which drops every
+        ' counselor whose Stfp_ID is not in _staffForView.
         GetStaffPerson()
 
         Dim aErdBFPeerCounselor As Services.SystemAdministration.BusinessObjects.BFPCSetupDatasetEntity = _systemAdminCSService.GetBFPCSetup()
