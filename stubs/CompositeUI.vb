@@ -194,10 +194,6 @@ Namespace Microsoft.Practices.CompositeUI
             _list.Remove(item)
             If _owner IsNot Nothing Then _owner.EventTopics.Unregister(item)
         End Sub
-
-        Public Function Contains(ByVal item As Object) As Boolean
-            Return _list.Contains(item)
-        End Function
     End Class
 
     ''' <summary>
@@ -272,13 +268,9 @@ Namespace Microsoft.Practices.CompositeUI.EventBroker
 
     Public Enum PublicationScope
         [Global]
-        WorkItem
-        Descendants
     End Enum
 
     Public Enum ThreadOption
-        Publisher
-        Background
         UserInterface
     End Enum
 
