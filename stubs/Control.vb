@@ -127,7 +127,8 @@ Namespace TALMEBEX.Infrastructure.Control
             SelectedIndex = -1
             Dim binding As Binding = DataBindings("SelectedValue")
             If binding Is Nothing OrElse Not binding.IsBinding Then Return
-            If binding.BindingManagerBase.Position >= 0 AndAlso binding.BindingManagerBase.Position < binding.BindingManagerBase.Count Then binding.ReadValue()
+            Dim record As BindingManagerBase = binding.BindingManagerBase
+            If record.Position >= 0 AndAlso record.Position < record.Count Then binding.ReadValue()
         End Sub
     End Class
 

@@ -28,6 +28,12 @@ Friend Module StubData
         Return CStr(row(column))
     End Function
 
+    ''' <summary>The text in valueColumn of the first row whose keyColumn holds key; empty where none does.</summary>
+    Public Function Lookup(ByVal table As String, ByVal keyColumn As String, ByVal key As String, ByVal valueColumn As String) As String
+        Dim row As DataRow = Rows(table).FirstOrDefault(Function(r) Text(r, keyColumn) = key)
+        Return If(row Is Nothing, String.Empty, Text(row, valueColumn))
+    End Function
+
     Public Function UtcDate(ByVal row As DataRow, ByVal column As String) As Date
         Return Date.Parse(Text(row, column), CultureInfo.InvariantCulture, DateTimeStyles.AdjustToUniversal Or DateTimeStyles.AssumeUniversal)
     End Function
@@ -119,10 +125,6 @@ Namespace TALMEBEX.UserController.Services
             Return list
         End Function
 
-        Private Shared Function MyAgencies() As String()
-            Return Text(SignedIn(), "Agencies").Split(" "c)
-        End Function
-
         Public Function GetUsersFromMyClinic(ByVal includeInactive As Boolean, ByVal activeOnly As Boolean) As ClientList(Of cStaffPerson) Implements TALMEBEX.UserController.Interface.Services.IUserService.GetUsersFromMyClinic
             Dim clinic As String = Text(SignedIn(), "Clinic")
             Return Staff(Function(r) Text(r, "Clinic") = clinic, includeInactive, False, activeOnly)
@@ -139,7 +141,8 @@ Namespace TALMEBEX.UserController.Services
 
         Public Function GetUsersFromMyAgencies(ByVal includeInactive As Boolean, ByVal includeDeleted As Boolean, ByVal includeMyOwnAgency As Boolean, ByVal activeOnly As Boolean) As ClientList(Of cStaffPerson) Implements TALMEBEX.UserController.Interface.Services.IUserService.GetUsersFromMyAgencies
             Dim agency As String = Text(SignedIn(), "Agency")
-            Return Staff(Function(r) MyAgencies().Contains(Text(r, "Agency")) AndAlso (includeMyOwnAgency OrElse Text(r, "Agency") <> agency), includeInactive, includeDeleted, activeOnly)
+            Dim agencies As String() = Text(SignedIn(), "Agencies").Split(" "c)
+            Return Staff(Function(r) agencies.Contains(Text(r, "Agency")) AndAlso (includeMyOwnAgency OrElse Text(r, "Agency") <> agency), includeInactive, includeDeleted, activeOnly)
         End Function
 
         Public Function GetAllUsers(ByVal includeInactive As Boolean, ByVal activeOnly As Boolean) As ClientList(Of cStaffPerson) Implements TALMEBEX.UserController.Interface.Services.IUserService.GetAllUsers
@@ -228,8 +231,7 @@ Namespace TALMEBEX.ErrorMessageController.Services
         Implements TALMEBEX.ErrorMessageController.Interface.Services.IErrorMessageService
 
         Public Function GetErrorMessage(ByVal errorID As Integer) As TALMEBEX.ErrorMessageController.Interface.BusinessEntities.cErrorMessage Implements TALMEBEX.ErrorMessageController.Interface.Services.IErrorMessageService.GetErrorMessage
-            Dim row As DataRow = Rows("ErrorMessage").FirstOrDefault(Function(r) Text(r, "ID") = errorID.ToString())
-            Return New TALMEBEX.ErrorMessageController.Interface.BusinessEntities.cErrorMessage With {.PublicErrorDc = If(row Is Nothing, String.Empty, Text(row, "Text"))}
+            Return New TALMEBEX.ErrorMessageController.Interface.BusinessEntities.cErrorMessage With {.PublicErrorDc = Lookup("ErrorMessage", "ID", errorID.ToString(), "Text")}
         End Function
     End Class
 End Namespace
@@ -283,8 +285,7 @@ Namespace TALMEBEX.SystemParameterController.Services
         Implements TALMEBEX.SystemParameterController.Interface.Services.ISystemParameterService
 
         Public Function GetSystemParameter(ByVal name As String) As TALMEBEX.SystemParameterController.Interface.BusinessEntities.cSystemParameter Implements TALMEBEX.SystemParameterController.Interface.Services.ISystemParameterService.GetSystemParameter
-            Dim row As DataRow = Rows("SystemParameter").FirstOrDefault(Function(r) Text(r, "Name") = name)
-            Return New TALMEBEX.SystemParameterController.Interface.BusinessEntities.cSystemParameter With {.CharacterValue = If(row Is Nothing, String.Empty, Text(row, "CharacterValue"))}
+            Return New TALMEBEX.SystemParameterController.Interface.BusinessEntities.cSystemParameter With {.CharacterValue = Lookup("SystemParameter", "Name", name, "CharacterValue")}
         End Function
     End Class
 End Namespace

@@ -115,9 +115,14 @@ Namespace BusinessEntities
         ''' </summary>
         Private Shared Sub SplitPhone(ByVal value As String, ByRef areaCode As String, ByRef number As String)
             Dim text As String = If(value, String.Empty)
-            If text.IndexOf(")"c) < 0 Then text = "(" & Left(Digits(text), 3) & ")" & Mid(Digits(text), 4)
-            areaCode = Digits(text.Substring(0, text.IndexOf(")"c)))
-            number = Digits(text.Substring(text.IndexOf(")"c) + 1))
+            Dim close As Integer = text.IndexOf(")"c)
+            If close < 0 Then
+                areaCode = Left(Digits(text), 3)
+                number = Mid(Digits(text), 4)
+            Else
+                areaCode = Digits(text.Substring(0, close))
+                number = Digits(text.Substring(close + 1))
+            End If
         End Sub
 
         Private Shared Function Digits(ByVal text As String) As String

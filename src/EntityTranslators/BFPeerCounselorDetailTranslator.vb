@@ -18,13 +18,6 @@ Namespace EntityTranslators
         Inherits StaffEntityTranslator(Of TALMEBEX.BFPCSetup.Interface.BusinessEntities.cBFPeerCounselorDetail, Services.SystemAdministration.BusinessObjects.BFPeerCounselorDetail)
 
         ''' <summary>
-        ''' Empty constructor
-        ''' </summary>
-        Public Sub New()
-            'do nothing
-        End Sub
-
-        ''' <summary>
         ''' Constructor to setup the staffID for the current user.  This constructor is 
         ''' recommended for multi-user scenarios.
         ''' </summary>
