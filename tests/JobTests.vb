@@ -289,6 +289,19 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub Close_TheMainWindowAsksToSaveTheBoxBeingTypedIn()
+        Using shell As MainForm = Open("Ann Baker")
+            Dim v As BFPCSetupView = EditOf(shell, "Carla Diaz")
+            v.txtNotes.Focus()
+            v.txtNotes.Text = "Typed"
+            Dim question As String = Answer("Cancel", Sub() shell.Close())
+            Assert.Contains("Do you want to save your changes before closing?", question)
+            Assert.False(shell.IsDisposed)
+            Assert.Same(v, View(shell))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TranslateEntities_RoundTripsWithStampsOriginalValuesUserNamesAndRecordedDate()
         Using shell As New MainForm("Ann Baker")
             Dim translator As IEntityTranslatorService = shell.RootWorkItem.Services.Get(Of IEntityTranslatorService)(True)

@@ -87,4 +87,14 @@ Public Class MainForm
         e.Cancel = Not answer.Data
         MyBase.OnFormClosing(e)
     End Sub
+
+    ''' <summary>
+    ''' Only Mono's close calls this, before FormClosing, and it validates every control, where
+    ''' .NET validates the active one alone: each bound box would write its value and read the
+    ''' others back, losing the box being typed in. Validation on close is left to the active
+    ''' control and the views, whose CheckAndSave commits it.
+    ''' </summary>
+    Public Overrides Function ValidateChildren() As Boolean
+        Return True
+    End Function
 End Class
