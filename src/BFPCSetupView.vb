@@ -238,7 +238,7 @@ Public Class BFPCSetupView
     ''Handles the validate for the ZIP code.  When the zip code is validated it attempts to fill in the other 
     'zip code, city, and state look up fields.
     Private Sub txtZipCode_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtZipCode.Validated
-        If txtZipCode.ReadOnly Then
+        If txtZipCode.ReadOnly OrElse bsBFPCList.Current Is Nothing Then
             Return
         End If
         Dim bfpc As cBFPeerCounselor
@@ -374,7 +374,7 @@ Public Class BFPCSetupView
                 NavigatorControl.EnableNavigation = _presenter.Validate(CType(bsBFPCList.Current, cBFPeerCounselor))
             End If
             SetActivateButtons()
-            PopulateModDateAndUser()
+            If bsBFPCList.Current IsNot Nothing Then PopulateModDateAndUser()
         End If
     End Sub
     ''handles move next item click
@@ -405,10 +405,11 @@ Public Class BFPCSetupView
 
     Private Sub txtPhoneNumber_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPhoneNumber.Validated
         Dim bRetVal As Boolean
-        If txtPhoneNumber.ReadOnly = False Then
+        If txtPhoneNumber.ReadOnly = False AndAlso bsBFPCList.Current IsNot Nothing Then
             Dim bfpc As cBFPeerCounselor = CType(bsBFPCList.Current, cBFPeerCounselor)
             ' The type combo opens only when the number is exactly 10 characters and numeric. When
-            ' the box is read-only, bRetVal stays False, so the type label is not marked required.
+            ' the box is read-only or there is no current record, bRetVal stays False, so the type
+            ' label is not marked required.
             bRetVal = ((bfpc.PrimaryPhoneFull.Trim.Length = 10) And _
                             (IsNumeric(bfpc.PrimaryPhoneFull)))
             cboPhoneType.ReadOnly = Not bRetVal
@@ -419,7 +420,7 @@ Public Class BFPCSetupView
 
     Private Sub txtAlternatePhoneNumber_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlternatePhoneNumber.Validated
         Dim bRetVal As Boolean
-        If txtAlternatePhoneNumber.ReadOnly = False Then
+        If txtAlternatePhoneNumber.ReadOnly = False AndAlso bsBFPCList.Current IsNot Nothing Then
             Dim bfpc As cBFPeerCounselor = CType(bsBFPCList.Current, cBFPeerCounselor)
             bRetVal = ((bfpc.AlternatePhoneFull.Trim.Length = 10) And _
                             (IsNumeric(bfpc.AlternatePhoneFull)))

@@ -339,10 +339,11 @@ Public Class BFPCSetupViewPresenter
 
     Public Function GetZipCode(ByVal zipCode As String) As cZipCodeLookUp
         Dim aZipCodeLookUp As New cZipCodeLookUp
-        ' Only a 5-character zip is looked up; any other length returns an empty lookup. The
-        ' string is converted to Int32, so "02134" is sent as 2134, and non-digits throw.
-        If zipCode.Length = 5 Then
-            aZipCodeLookUp = _zipCodeService.GetZipCodeLookUp(Convert.ToInt32(zipCode))
+        ' Only a 5-digit zip is looked up; any other returns an empty lookup. The string is
+        ' converted to Int32, so "02134" is sent as 2134.
+        Dim zip As Integer
+        If zipCode.Length = 5 AndAlso Int32.TryParse(zipCode, Globalization.NumberStyles.None, Nothing, zip) Then
+            aZipCodeLookUp = _zipCodeService.GetZipCodeLookUp(zip)
         End If
         Return aZipCodeLookUp
     End Function

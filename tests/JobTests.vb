@@ -95,7 +95,30 @@ Public Class JobTests
             Assert.False(v.cboUserName.ReadOnly)
             Assert.False(v.txtZipCode.ReadOnly)
         End Using
+        ' Cancelling the new record of an empty list leaves no current record to read.
+        Using shell As MainForm = Open("Ann Baker", Sub(root) root.Services.Add(Of ISystemAdminClinicService)(New NoCounselors()))
+            Dim v As BFPCSetupView = View(shell)
+            v.NavigatorControl.btnAdd.PerformClick()
+            v.txtZipCode.Focus()
+            v.bsBFPCList.CancelEdit()
+            v.txtNotes.Focus()
+            Assert.Equal(0, v.bsBFPCList.Count)
+            Assert.False(v.btnMakeBFPC.Enabled)
+        End Using
     End Sub
+
+    ''' <summary>A server with no counselors yet.</summary>
+    Private Class NoCounselors
+        Implements ISystemAdminClinicService
+
+        Public Function GetBFPCSetup() As BFPCSetupDatasetEntity Implements ISystemAdminClinicService.GetBFPCSetup
+            Return New BFPCSetupDatasetEntity With {.BFPeerCounselorList = {}}
+        End Function
+
+        Public Function SaveBFPCSetup(ByVal dataset As BFPCSetupDatasetEntity) As BFPCSetupDatasetEntity Implements ISystemAdminClinicService.SaveBFPCSetup
+            Return GetBFPCSetup()
+        End Function
+    End Class
 
     <Fact>
     Public Sub EditCounselor_KeepsTheUserAndOpensAPhoneTypeOnlyForTenDigits()
@@ -126,6 +149,9 @@ Public Class JobTests
             Assert.Equal("Troutdale", counselor.City)
             counselor.ZipCode = "97060"
             Answer("Cancel", Sub() p.OnZipCodeChange(counselor), 0)
+            Assert.Equal("Troutdale", counselor.City)
+            counselor.ZipCode = "9720A"
+            p.OnZipCodeChange(counselor)
             Assert.Equal("Troutdale", counselor.City)
             counselor.ZipCode = "99999"
             p.OnZipCodeChange(counselor)
