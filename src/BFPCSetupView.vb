@@ -343,7 +343,7 @@ Public Class BFPCSetupView
     End Sub
     ''set new object
     Private Sub bsBFPCList_AddingNew(ByVal sender As Object, ByVal e As System.ComponentModel.AddingNewEventArgs) Handles bsBFPCList.AddingNew
-        e.NewObject = _presenter.CreateBCPeerCounselor()
+        e.NewObject = _presenter.CreateBFPeerCounselor()
         cboUserName.Focus()
     End Sub
     ''set security if one is populated
@@ -356,7 +356,7 @@ Public Class BFPCSetupView
     ''new 
     Private Sub bsCBFPeerCounselorDetailList_AddingNew(ByVal sender As Object, ByVal e As System.ComponentModel.AddingNewEventArgs) Handles bsCBFPeerCounselorDetailList.AddingNew
         ' New history rows come from the presenter and are linked to the current counselor's ID.
-        e.NewObject = _presenter.CreateBCPeerCounselorDetail()
+        e.NewObject = _presenter.CreateBFPeerCounselorDetail()
         Dim bcd As cBFPeerCounselorDetail = CType(e.NewObject, cBFPeerCounselorDetail)
         If bsBFPCList.Current IsNot Nothing Then
             Dim bcp As cBFPeerCounselor = CType(bsBFPCList.Current, cBFPeerCounselor)

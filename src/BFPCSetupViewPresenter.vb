@@ -42,7 +42,7 @@ Public Class BFPCSetupViewPresenter
     Private _staffForEdit, _activeStaffForEdit As ClientList(Of cStaffPerson)
     Private _language As ClientList(Of cCode)
     Private _edLevel As ClientList(Of cCode)
-    Private _brestFeedingEd As ClientList(Of cCode)
+    Private _breastFeedingEd As ClientList(Of cCode)
     Private _phoneType As ClientList(Of cCode)
     Private _altPhoneType As ClientList(Of cCode)
     Private _updateLevel As Level?
@@ -166,7 +166,7 @@ Public Class BFPCSetupViewPresenter
 
         _language = _codeService.GetCodeList(9, True).cCodeList
         _edLevel = _codeService.GetCodeList(53, True).cCodeList
-        _brestFeedingEd = _codeService.GetCodeList(38, True).cCodeList
+        _breastFeedingEd = _codeService.GetCodeList(38, True).cCodeList
         ' Phone and alternate phone types come from the same code list, fetched twice.
         _phoneType = _codeService.GetCodeList(105, True).cCodeList
         _altPhoneType = _codeService.GetCodeList(105, True).cCodeList
@@ -175,8 +175,8 @@ Public Class BFPCSetupViewPresenter
         ' counselor whose Stfp_ID is not in _staffForView.
         GetStaffPerson()
 
-        Dim aErdBFPeerCounselor As Services.SystemAdministration.BusinessObjects.BFPCSetupDatasetEntity = _systemAdminCSService.GetBFPCSetup()
-        _bfPCEntity = _translator.Translate(Of cBFPCSetupDatasetEntity)(aErdBFPeerCounselor)
+        Dim aErdPCEntity As Services.SystemAdministration.BusinessObjects.BFPCSetupDatasetEntity = _systemAdminCSService.GetBFPCSetup()
+        _bfPCEntity = _translator.Translate(Of cBFPCSetupDatasetEntity)(aErdPCEntity)
 
         RemoveCounselorsOfHiddenStaff()
 
@@ -253,7 +253,7 @@ Public Class BFPCSetupViewPresenter
 
     End Sub
 
-    Public Function CreateBCPeerCounselor() As cBFPeerCounselor
+    Public Function CreateBFPeerCounselor() As cBFPeerCounselor
         Dim bfPC As New cBFPeerCounselor(True)
         ' New counselors get the default area code for both phones. This is empty when the
         ' parameter is missing or out of range.
@@ -262,7 +262,7 @@ Public Class BFPCSetupViewPresenter
         Return bfPC
     End Function
 
-    Public Function CreateBCPeerCounselorDetail() As cBFPeerCounselorDetail
+    Public Function CreateBFPeerCounselorDetail() As cBFPeerCounselorDetail
         Return New cBFPeerCounselorDetail(True)
     End Function
 
@@ -287,8 +287,8 @@ Public Class BFPCSetupViewPresenter
 
         If BFPeerCounselor.isNew Then
             Dim nbrFoundName As Integer = 0
-            For Each BFPeerCounselor1 As cBFPeerCounselor In Data.cBFPeerCounselorList
-                With BFPeerCounselor1
+            For Each listedCounselor As cBFPeerCounselor In Data.cBFPeerCounselorList
+                With listedCounselor
                     Dim stfpid As Guid = .Stfp_ID
 
                     If stfpid.Equals(BFPeerCounselor.Stfp_ID) Then
@@ -584,7 +584,7 @@ Public Class BFPCSetupViewPresenter
 
     Public ReadOnly Property BreastFeedingEd() As ClientList(Of cCode)
         Get
-            Return _brestFeedingEd
+            Return _breastFeedingEd
         End Get
     End Property
 

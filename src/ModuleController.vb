@@ -61,7 +61,7 @@ Public Class ModuleController
     ''' <param name="e">A TALMEBEX.Infrastructure.Interface.EventArgs(Of String) 
     ''' containing the name of the view to show in Data property.</param>
     <EventSubscription("BF PC Setup", Thread:=ThreadOption.UserInterface)> _
-    Public Sub OnShowOtherNames(ByVal sender As Object, ByVal e As TALMEBEX.Infrastructure.Interface.EventArgs(Of String))
+    Public Sub OnShowBFPCSetup(ByVal sender As Object, ByVal e As TALMEBEX.Infrastructure.Interface.EventArgs(Of String))
         'Shows the named view in the MainWorkspace.
         Dim view As BFPCSetupView = Me.ShowViewInWorkspace(Of BFPCSetupView)("MainWorkspace")
 

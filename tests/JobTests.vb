@@ -139,7 +139,7 @@ Public Class JobTests
     Public Sub ZipLookup_OneCityFillsCitySeveralAskTheChooseCityPopupNoneKeepsIt()
         Using shell As MainForm = Open("Ann Baker")
             Dim p As BFPCSetupViewPresenter = Presenter(shell)
-            Dim counselor As cBFPeerCounselor = p.CreateBCPeerCounselor()
+            Dim counselor As cBFPeerCounselor = p.CreateBFPeerCounselor()
             counselor.ZipCode = "97201"
             p.OnZipCodeChange(counselor)
             Assert.Equal("Portland", counselor.City)

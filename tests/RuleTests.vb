@@ -34,7 +34,7 @@ Public Class RuleTests
     Public Sub DefaultAreaCode_KeepsTheTextOfZeroTo998Only(ByVal stored As String, ByVal expected As String)
         Using shell As MainForm = Open("Ann Baker", Sub(root) root.Services.Add(Of ISystemParameterService)(New AreaCodeParameter(stored)))
             Assert.Equal(expected, Presenter(shell).DefaultAreaCode)
-            Assert.Equal(expected, Presenter(shell).CreateBCPeerCounselor().PrimaryPhoneFull)
+            Assert.Equal(expected, Presenter(shell).CreateBFPeerCounselor().PrimaryPhoneFull)
         End Using
     End Sub
 
@@ -56,7 +56,7 @@ Public Class RuleTests
     Public Sub OnZipCodeChange_LooksUpOnlyAFiveCharacterZip()
         Using shell As MainForm = Open("Ann Baker")
             Dim p As BFPCSetupViewPresenter = Presenter(shell)
-            Dim counselor As cBFPeerCounselor = p.CreateBCPeerCounselor()
+            Dim counselor As cBFPeerCounselor = p.CreateBFPeerCounselor()
             counselor.City = "Gresham"
             counselor.ZipCode = "9720"
             p.OnZipCodeChange(counselor)
