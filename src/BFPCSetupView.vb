@@ -32,7 +32,7 @@ Public Class BFPCSetupView
             _presenter = value
             ' The view hands itself to the presenter, which ObjectBuilder creates new for each
             ' view.
-            _presenter.View = CType(Me, IBFPCSetupView)
+            _presenter.View = Me
         End Set
     End Property
 
@@ -194,7 +194,7 @@ Public Class BFPCSetupView
         cboAlternatePhoneType.MyActiveList = _presenter.AltPhoneTypeActive
 
     End Sub
-    ''Make Make Bf Pc and deactivate BF PC button enabled or disabled based on the Peer Counselor Selected
+    ''Make the Make BF PC and Deactivate BF PC buttons enabled or disabled based on the Peer Counselor Selected
     Private Sub SetActivateButtons()
         'Disable all controls if the user has been deleted
         If cboUserName.SelectedItem IsNot Nothing Then
@@ -270,11 +270,10 @@ Public Class BFPCSetupView
         End If
 
         For Each bfpr As cBFPeerCounselorDetail In pc.cBFPeerCounselorDetailList
-            Dim bf As cBFPeerCounselorDetail = bfpr
-            If bf.ModifyDt > dtDate Then
-                dtDate = bf.ModifyDt
-                strModifiedUser = bf.ModifiedUserName
-                strModifiedDate = bf.ModifiedDate
+            If bfpr.ModifyDt > dtDate Then
+                dtDate = bfpr.ModifyDt
+                strModifiedUser = bfpr.ModifiedUserName
+                strModifiedDate = bfpr.ModifiedDate
             End If
         Next
 

@@ -140,9 +140,8 @@ Public Class BFPCSetupViewPresenter
             Dim staffForEditFiltered As System.Collections.Hashtable
             Dim user As cStaffPerson
             With bfpc
-                Dim stfp_ID As Guid = .Stfp_ID
                 staffForEditFiltered = New System.Collections.Hashtable
-                staffForEditFiltered.Add("ID", stfp_ID)
+                staffForEditFiltered.Add("ID", .Stfp_ID)
                 ' Requires GetStaffPerson to have run; until then _staffForEdit is Nothing.
                 user = _staffForEdit.FindFirstInTheList(staffForEditFiltered)
             End With
@@ -289,9 +288,7 @@ Public Class BFPCSetupViewPresenter
             Dim nbrFoundName As Integer = 0
             For Each listedCounselor As cBFPeerCounselor In Data.cBFPeerCounselorList
                 With listedCounselor
-                    Dim stfpid As Guid = .Stfp_ID
-
-                    If stfpid.Equals(BFPeerCounselor.Stfp_ID) Then
+                    If .Stfp_ID.Equals(BFPeerCounselor.Stfp_ID) Then
                         nbrFoundName += 1
                     End If
                 End With
@@ -433,7 +430,7 @@ Public Class BFPCSetupViewPresenter
         Dim ErrorService As IErrorMessageService = WorkItem.Services.Get(Of IErrorMessageService)(True)
         Dim ErrorMessage As cErrorMessage = ErrorService.GetErrorMessage(4006)
         ErrorMessage.PublicErrorDc = String.Format(ErrorMessage.PublicErrorDc, "BF PC Setup")
-        Dim DialogResult As DialogResult = MessageBox.Show(ErrorMessage.PublicErrorDc, "Unable to DeActivate",
+        MessageBox.Show(ErrorMessage.PublicErrorDc, "Unable to DeActivate",
                         MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
